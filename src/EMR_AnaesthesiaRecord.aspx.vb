@@ -147,8 +147,8 @@ Partial Class EMR_AnaesthesiaRecord
             If e.CommandName = "DeleteRow" Then
                 Dim dt = New DataTable()
 
-                dt.Columns.Add("DOC_NAME")
-                dt.Columns.Add("DO_CODE")
+                dt.Columns.Add("AS_DESC")
+                dt.Columns.Add("AS_CODE")
 
                 Dim lblAnaesthasia As New Label
                 Dim rowAnaesthasiaCode As New HtmlInputHidden
@@ -888,21 +888,21 @@ Partial Class EMR_AnaesthesiaRecord
             objAnaeRec.PO_CODE = 0
             objAnaeRec.FLUIDS = ""
             objAnaeRec.TORNIQUET = ""
-            objAnaeRec.LARYNGOSCOPY = txtLaryngoscopy.Value.Replace("'", "''")
-            objAnaeRec.AIRWAY_PACK = txtPack.Value.Replace("'", "''")
-            objAnaeRec.REGIONAL_DETAILS = txtRegionalDetails.Value.Replace("'", "''")
+            objAnaeRec.LARYNGOSCOPY = txtLaryngoscopy.Value
+            objAnaeRec.AIRWAY_PACK = txtPack.Value
+            objAnaeRec.REGIONAL_DETAILS = txtRegionalDetails.Value
 
-            objAnaeRec.BLOODLOSS = txtEstimated.Value.Replace("'", "''")
-            objAnaeRec.DURSURGERY = txtDurationSurgery.Value.Replace("'", "''")
-            objAnaeRec.DURANAESTHASIA = txtDurationAnaesthesia.Value.Replace("'", "''")
-            objAnaeRec.SPECIALINSTRUCT = txtSpecialInstructions.Value.Replace("'", "''")
-            objAnaeRec.INTRAOP_INVEST = txtInvestigations.Value.Replace("'", "''")
-            objAnaeRec.INTRAOP_COURSE = txtIntraoperative.Value.Replace("'", "''")
+            objAnaeRec.BLOODLOSS = txtEstimated.Value
+            objAnaeRec.DURSURGERY = txtDurationSurgery.Value
+            objAnaeRec.DURANAESTHASIA = txtDurationAnaesthesia.Value
+            objAnaeRec.SPECIALINSTRUCT = txtSpecialInstructions.Value
+            objAnaeRec.INTRAOP_INVEST = txtInvestigations.Value
+            objAnaeRec.INTRAOP_COURSE = txtIntraoperative.Value
 
             objAnaeRec.DURSURGERY_UNIT = ddlDurationSurgery.SelectedValue
             objAnaeRec.DURANAESTHASIA_UNIT = ddlDurationAnaesthesia.SelectedValue
             objAnaeRec.BLOOD_UNIT = ddlEstimated.SelectedValue
-            objAnaeRec.AN_MEDICINE = txtoldMedication.Value.Replace("'", "''")
+            objAnaeRec.AN_MEDICINE = txtoldMedication.Value
 
             With rptSurgeon
                 For i As Integer = 0 To rptSurgeon.Items.Count - 1
@@ -1011,7 +1011,7 @@ Partial Class EMR_AnaesthesiaRecord
         Dim ObjGenFun As New GenFunction
 
         Try
-            dtEMR = ObjOPNotesBLL.GetAnaesthesiaRecord(Request("pt_no"), CLng(Val(hidCode.Value)), Request("DoCode"), Request("IP_No"), Request("VisitNo"))
+            dtEMR = ObjOPNotesBLL.GetAnaesthesiaRecord(Request("pt_no"), CLng(Val(hidCode.Value)), Request("DoCode"), Request("IPNo"), Request("VisitNo"))
 
             If dtEMR.Rows.Count > 0 Then
                 hidCode.Value = dtEMR.Rows(0)("AN_CODE")
@@ -1160,7 +1160,7 @@ Partial Class EMR_AnaesthesiaRecord
             RunScript("$('#hdnChanged').val('0')", True)
 
             IPDateSelDiv.InnerHtml = ""
-            dtEMR = ObjOPNotesBLL.GetAnaesthesiaRecordDate(Request("pt_no"), Request("Docode"), Request("IP_NO"), Request("VisitNo"), "")
+            dtEMR = ObjOPNotesBLL.GetAnaesthesiaRecordDate(Request("pt_no"), Request("Docode"), Request("IPNo"), Request("VisitNo"), "")
 
             If dtEMR.Rows.Count = 0 Then
                 RunScript("$('#btnCloseIPAdmission').click();", True)
@@ -1241,7 +1241,7 @@ Partial Class EMR_AnaesthesiaRecord
 
             AnaestheticDto.AN_CODE = CLng(Val(paramData("AN_CODE")))
             AnaestheticDto.Slno = CLng(Val(paramData("Slno")))
-            AnaestheticDto.Medication = paramData("Medication").Replace("'", "''")
+            AnaestheticDto.Medication = paramData("Medication")
 
             AnaestheticDto.INCISION = paramData("INCISION")
             AnaestheticDto.CLOSURE = paramData("CLOSURE")
@@ -1252,13 +1252,13 @@ Partial Class EMR_AnaesthesiaRecord
             AnaestheticDto.PULSE = paramData("PULSE")
             AnaestheticDto.PNS = paramData("PNS")
 
-            AnaestheticDto.VENTILATOR = paramData("VENTILATOR").Replace("'", "''")
-            AnaestheticDto.TIDALVOLUME = paramData("TIDALVOLUME").Replace("'", "''")
+            AnaestheticDto.VENTILATOR = paramData("VENTILATOR")
+            AnaestheticDto.TIDALVOLUME = paramData("TIDALVOLUME")
             AnaestheticDto.URINE = Val(paramData("URINE"))
-            AnaestheticDto.FREQUENCY = paramData("FREQUENCY").Replace("'", "''")
+            AnaestheticDto.FREQUENCY = paramData("FREQUENCY")
             AnaestheticDto.PO_CODE = CLng(paramData("PO_CODE"))
-            AnaestheticDto.FLUIDS = paramData("FLUIDS").Replace("'", "''")
-            AnaestheticDto.TORNIQUET = paramData("TORNIQUET").Replace("'", "''")
+            AnaestheticDto.FLUIDS = paramData("FLUIDS")
+            AnaestheticDto.TORNIQUET = paramData("TORNIQUET")
             Return CStr(ObjAnaestheticBll.SaveAnasthesiaMonitoring(AnaestheticDto, CLng(Val(paramData("Slno"))), CLng(Val(paramData("AN_CODE")))))
         Catch ex As Exception
             ObjGenFun.AddToLogFile("Method : " + System.Reflection.MethodBase.GetCurrentMethod().Name + " , " + "Exception: " + ex.Message + " Exception Path : " + Web.HttpContext.Current.Request.RawUrl, ex, "", "")

@@ -1,4 +1,4 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeFile="AnaesthesiaRecord.aspx.vb"
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="AnaesthesiaRecord.aspx.vb"
     Inherits="EMR_AnaesthesiaRecord" %>
 
 <!DOCTYPE html>
@@ -12,6 +12,8 @@
     <link href="../jqueryui/css/cupertino/jquery-ui-1.10.0.custom.min.css" rel="stylesheet"
         type="text/css" />
     <link href="../CSS/jquery.datetimepicker.css" rel="stylesheet" type="text/css" />
+    <script src="../Scripts/jquery-1.10.2.min.js" type="text/javascript"></script>
+    <script src="../Scripts/EMR.js" type="text/javascript"></script>
 
     <script type="text/javascript">
         $(document).ready(function () {
@@ -31,35 +33,35 @@
                     openWin(url, "Dialog", 1000, 680, "Y");
                 }
             });
-            $("#ddlSurgeon").bind("change keydown", function () {
+            $(document).on("change keydown", "#TxtSurgeon", function () {
                 var strsurgeon = $(this).val();
                 var strarray = strsurgeon.split("~");
                 if (strarray.length > 1) {
                     $("#hidSurgenCode").val(strarray[1]);
                 }
             });
-            $("#txtAnaesthasia").bind("change keydown", function () {
+            $(document).on("change keydown", "#TxtAnaesthasia", function () {
                 var strAnaesthasia = $(this).val();
                 var strarray = strAnaesthasia.split("~");
                 if (strarray.length > 1) {
                     $("#hidAnaesthasiaCode").val(strarray[1]);
                 }
             });
-            $("#ddlAssitants").bind("change keydown", function () {
+            $(document).on("change keydown", "#TxtAssistants", function () {
                 var strAssitants = $(this).val();
                 var strarray = strAssitants.split("~");
                 if (strarray.length > 1) {
                     $("#hidAssistantsCode").val(strarray[1]);
                 }
             });
-            $("#ddlTechnique").bind("change keydown", function () {
+            $(document).on("change keydown", "#txtTechnique", function () {
                 var strTechnique = $(this).val();
                 var strarray = strTechnique.split("~");
                 if (strarray.length > 1) {
                     $("#hidTechniqueCode").val(strarray[1]);
                 }
             });
-            $("#ddlMedication").bind("change keydown", function () {
+            $(document).on("change keydown", "#txtMedication", function () {
                 var strMedication = $(this).val();
                 var strarray = strMedication.split("~");
                 if (strarray.length > 1) {
@@ -73,30 +75,37 @@
                     $("#hidAnaesthasiologistCode").val(strarray[1]);
                 }
             });
-            $("#txtIVAccess").bind("change keydown", function () {
+            $(document).on("change keydown", "#txtIVAccess", function () {
                 var strIVAccess = $(this).val();
                 var strarray = strIVAccess.split("~");
                 if (strarray.length > 1) {
                     $("#hidIvAccessCode").val(strarray[1]);
                 }
             });
-            $("#ddlImplants").bind("change keydown", function () {
+            $(document).on("change keydown", "#TxtImplants", function () {
                 var strImplants = $(this).val();
                 var strarray = strImplants.split("~");
                 if (strarray.length > 1) {
                     $("#hidImplantsCode").val(strarray[1]);
                 }
             });
-            $("#BtnPreview").click(function () {
+            $(document).on("change keydown", "#txtNameofProcedure", function () {
+                var strProcedure = $(this).val();
+                var strarray = strProcedure.split("~");
+                if (strarray.length > 1) {
+                    $("#hidProcedureCOde").val(strarray[1]);
+                }
+            });
+            $(document).on("click", "#BtnPreview", function () {
                 if ($("#hidCode").val() != "")
-                    openWin('../Emr/AnaesthesiaRecordPreview.aspx?AnCode=' + $("#hidCode").val() + '&AllDoctor=<%=Request("AllDoctor")%>', "Dialog", 1000, 600, "Y");
+                    openWin('../EMR/AnaesthesiaRecordPreview.aspx?AnCode=' + $("#hidCode").val() + '&AllDoctor=<%=Request("AllDoctor")%>', "Dialog", 1000, 600, "Y");
                 else
                     jAlert("Enter an Anaesthesia Details to Preview");
             });
-            $("input,select").bind("focus click keydown select", function () {
+            $(document).on("focus click keydown select", "input,select", function () {
                 sCurId = $(this).attr("id");
             });
-            $("input,select").on('keydown', function () {
+            $(document).on('keyup', "input,select", function () {
                 $('#divHelp').hide();
                 if ($(this).hasClass("Mandatory") == false) {
                     var sCurWord = $("#" + $(this).attr("id") + "").val();
@@ -120,7 +129,79 @@
                     }
                 }
             });
+            $(document).on("click", "#BtnEdit", function () {
+                $('Select,textarea,input').removeAttr('disabled');
+                $('#BtnNew,#BtnEdit,#BtnPreview,#BtnDelete').attr('disabled', 'disabled');
+                $('#hdnNew').val('E');
+            });
+            $(document).on("click", "#BtnDelete", function () {
+                var anCode = $("#hidCode").val();
+                if (anCode == "" || anCode == "0") {
+                    jAlert("No Anaesthesia Record to Delete");
+                } else if (confirm("Delete this Anaesthesia Record?")) {
+                    PageMethod("DeleteAnesthesiaRecord", { AnCode: anCode }, function () {
+                        window.location.href = window.location.href;
+                    });
+                }
+            });
+            $(document).on("click", "#IPDateSelDiv li", function () {
+                $("#hidCode").val($(this).attr("data-OTCode"));
+                __doPostBack('BtnCancel', '');
+            });
+            $(document).on("click", "#btnCloseIPAdmission", function () {
+                $("#IPDateSelDiv").hide();
+            });
+            $(document).on("click", "#btnMonitor", function () {
+                var paramData = { AN_CODE: $("#hidCode").val(), Slno: $("#hdnMinitorSlno").val() };
+                if (paramData.AN_CODE == "" || paramData.AN_CODE == "0") {
+                    ShowError('Warning', 'Save the Anaesthesia Record first.');
+                    return;
+                }
+                $.each(MonitorFields, function (key, id) { paramData[key] = $("#" + id).val(); });
+                $.each(MonitorChecks, function (key, id) { paramData[key] = $("#" + id).is(":checked") ? "Y" : "N"; });
+                PageMethod("SaveMonitoring", paramData, function (slno) {
+                    if (slno == "" || slno == "0") {
+                        ShowError('Error', 'Failed to Save.');
+                        return;
+                    }
+                    ShowError('Info', 'Data Saved Successfully');
+                    $("#hdnMinitorSlno").val("");
+                    LoadMonitorList();
+                    $("#DivMonitoringDDet input[type=checkbox], #DivMonitoringDDet input[type=radio]").prop("checked", false);
+                    $("#DivMonitoringDDet .ClsText, #txtTorniquet, #txtPremedication").val("");
+                });
+            });
+            $(document).on("click", "#DivPrevMonitorDet li", function () {
+                PageMethod("GetMonitoring", { AN_CODE: $("#hidCode").val(), Slno: $(this).attr("data-MonitorSlno") }, function (entry) {
+                    $.each(MonitorFields, function (key, id) { $("#" + id).val(entry[key]); });
+                    $.each(MonitorChecks, function (key, id) { $("#" + id).prop("checked", entry[key] == "Y"); });
+                    $("#hdnMinitorSlno").val(entry.Slno);
+                    LoadMonitorList();
+                });
+            });
+            LoadMonitorList();
+            Sys.WebForms.PageRequestManager.getInstance().add_endRequest(function () {
+                $("#hdnMinitorSlno").val("");
+                LoadMonitorList();
+            });
         });
+        var MonitorFields = { TimeFrom: "txtTimeFrom", TimeTo: "txtTimeTo", Medication: "txtPremedication", VENTILATOR: "txtVentilator",
+            TIDALVOLUME: "txtTidalVolume", URINE: "txtUrine", FREQUENCY: "txtFrequency", PO_CODE: "txtPosition", FLUIDS: "txtFluids", TORNIQUET: "txtTorniquet" };
+        var MonitorChecks = { INCISION: "optIncision", CLOSURE: "optCLOSURE", ECG: "chkECG", NIBP: "chkNIBP", ARTBP: "chkARTBP", PULSE: "chkPULSE", PNS: "chkPNS" };
+        function PageMethod(name, paramData, success) {
+            $.ajax({ type: "POST", url: "AnaesthesiaRecord.aspx/" + name, contentType: "application/json; charset=utf-8", dataType: "json",
+                data: JSON.stringify({ paramData: paramData }), success: function (result) { success(result.d); } });
+        }
+        function LoadMonitorList() {
+            var anCode = $("#hidCode").val();
+            if (anCode == "" || anCode == "0") {
+                $("#DivPrevMonitorDet").html("");
+                return;
+            }
+            PageMethod("LoadPreviousMonitorData", { AnCode: anCode, Slno: $("#hdnMinitorSlno").val() }, function (html) {
+                $("#DivPrevMonitorDet").html(html);
+            });
+        }
         
     </script>
 
@@ -164,7 +245,7 @@
             </label>
         </div>
         <div id="ContentDetail" style="width: 100%; box-sizing: border-box;">
-            <asp:UpdatePanel ID="UpdatePanel1" runat="server" style="width: 100%;">
+            <asp:UpdatePanel ID="UpdatePanel1" runat="server">
                 <ContentTemplate>
                 <input type="hidden" id="hidCode" runat="server"/>
                 <input type="hidden" id="hdnMinitorSlno" runat="server" />
@@ -197,7 +278,7 @@
                 </div>
                 <div style="width: 76%; float: left;">
                     <div id="DivSurgeonsDet" runat="server" class="LGBorder">
-                        <input type="text" id="TxtSurgeon" runat="server" class="Mandatory" style="width: 85%"
+                        <input type="text" id="TxtSurgeon" runat="server" style="width: 85%"
                             placeholder="Select Surgeon" />
                         <input type="Button" id="BtnSurgeon" runat="server" class="NewButton" value="Add"
                             style="width: 36px" />
@@ -535,6 +616,7 @@
                         <input type="text" id="txtTimeTo" runat="server" style="width: 100px;" />
                     <textarea id="txtPremedication" runat="server" maxlength="2000" style="width: 95%;height: 255px;margin-left: 4px;"></textarea>
                     <div id="DivMonitoringDDet" runat="server" class="LGBorder" style="padding: 13px;">
+                            <input type="button" id="btnMonitor" class="NewButton" value="Save Monitoring" />
                             <div style="padding: 3px; height: 20px;">
                                 <input type="radio" id="optIncision" name="optIncision" runat="server" /><label for="optIncision"
                                     style="margin-left: 3px; cursor: pointer;">INCISION</label>
@@ -683,7 +765,6 @@
                             </table>
                         </div>
                     </div>
-                    </div>
                     <div style="width: 23%;float:right;" id="DivPrevMonitor" class="LGBorder">
                         <div id="DivPrevMonitorDet" runat="server">
                         
@@ -756,7 +837,7 @@
     <div id="divFooterTools" class="LGBorder LGShadow" style="position: fixed; bottom: -4px;
         left: 0px; background-color: #f1f1f1; width: 100%; padding: 10px; text-align: right;
         box-sizing: border-box;">
-        <asp:UpdatePanel ID="UpdatePanel6" runat="server" style="width: 100%;">
+        <asp:UpdatePanel ID="UpdatePanel6" runat="server">
             <ContentTemplate>
                 <input type="button" style="height: 30px" class="NewButton eventNew" id="BtnNew"
                     value="New [Alt+N]" runat="server" />

@@ -1,0 +1,1 @@
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="AjaxRequest.aspx.vb" Inherits="AjaxRequest" %>
