@@ -102,7 +102,7 @@
                 else
                     jAlert("Enter an Anaesthesia Details to Preview");
             });
-            $(document).on("focus click keydown select", "input,select", function () {
+            $("input,select").bind("focus click keydown select", function () {
                 sCurId = $(this).attr("id");
             });
             $(document).on('keyup', "input,select", function () {
