@@ -151,6 +151,9 @@
             $(document).on("click", "#btnCloseIPAdmission", function () {
                 $("#IPDateSelDiv").hide();
             });
+            $(document).on("click", "#imgMenuSelector", function () {
+                $("#IPDateSelDiv").show();
+            });
             $(document).on("click", "#btnMonitor", function () {
                 var paramData = { AN_CODE: $("#hidCode").val(), Slno: $("#hdnMinitorSlno").val() };
                 if (paramData.AN_CODE == "" || paramData.AN_CODE == "0") {
@@ -240,6 +243,7 @@
     <div id="SummaryDiv" style="width: 100%; padding: 3px !important; box-sizing: border-box;
         overflow: auto;">
         <div class="TitleDisplay">
+            <img id="imgMenuSelector" src="../Img/menu.png" alt="Records" style="cursor: pointer; display: none;" />
             <label id="lblTitle" runat="server">
                 Anaesthesia Record
             </label>
