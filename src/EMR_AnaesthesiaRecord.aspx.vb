@@ -166,7 +166,7 @@ Partial Class EMR_AnaesthesiaRecord
                     RptAnaesthasia.DataSource = dt
                     RptAnaesthasia.DataBind()
                 Else
-                    RptAnaesthasia.DataSource = Nothing
+                    RptAnaesthasia.DataSource = dt
                     RptAnaesthasia.DataBind()
                 End If
             End If
@@ -203,7 +203,7 @@ Partial Class EMR_AnaesthesiaRecord
                 rptSurgeon.DataSource = dt
                 rptSurgeon.DataBind()
             Else
-                rptSurgeon.DataSource = Nothing
+                rptSurgeon.DataSource = dt
                 rptSurgeon.DataBind()
             End If
         End If
@@ -232,7 +232,7 @@ Partial Class EMR_AnaesthesiaRecord
                 RptAssistants.DataSource = dt
                 RptAssistants.DataBind()
             Else
-                RptAssistants.DataSource = Nothing
+                RptAssistants.DataSource = dt
                 RptAssistants.DataBind()
             End If
         End If
@@ -262,7 +262,7 @@ Partial Class EMR_AnaesthesiaRecord
                     rptProcedure.DataSource = dt
                     rptProcedure.DataBind()
                 Else
-                    rptProcedure.DataSource = Nothing
+                    rptProcedure.DataSource = dt
                     rptProcedure.DataBind()
                 End If
             End If
@@ -535,7 +535,7 @@ Partial Class EMR_AnaesthesiaRecord
                     RptImplants.DataSource = dt
                     RptImplants.DataBind()
                 Else
-                    RptImplants.DataSource = Nothing
+                    RptImplants.DataSource = dt
                     RptImplants.DataBind()
                 End If
             End If
@@ -629,7 +629,7 @@ Partial Class EMR_AnaesthesiaRecord
                     rptIVAccess.DataSource = dt
                     rptIVAccess.DataBind()
                 Else
-                    rptIVAccess.DataSource = Nothing
+                    rptIVAccess.DataSource = dt
                     rptIVAccess.DataBind()
                 End If
             End If
@@ -736,7 +736,7 @@ Partial Class EMR_AnaesthesiaRecord
                     LblMedication = DirectCast(rptRegional.Items(I).FindControl("LblMedication"), Label)
                     hdnMedicationCode = DirectCast(rptRegional.Items(I).FindControl("hdnMedicationCode"), HtmlInputHidden)
 
-                    If hdnTechniqueCode.Value <> e.CommandArgument.ToString() Then
+                    If I <> e.Item.ItemIndex Then
                         dt.Rows.Add(lblTechnique.Text, hdnTechniqueCode.Value, LblMedication.Text, hdnMedicationCode.Value)
                     End If
                 Next
@@ -745,7 +745,7 @@ Partial Class EMR_AnaesthesiaRecord
                     rptRegional.DataSource = dt
                     rptRegional.DataBind()
                 Else
-                    rptRegional.DataSource = Nothing
+                    rptRegional.DataSource = dt
                     rptRegional.DataBind()
                 End If
             End If
@@ -805,20 +805,26 @@ Partial Class EMR_AnaesthesiaRecord
 
     Protected Sub BtnCancel_ServerClick(sender As Object, e As EventArgs) Handles BtnCancel.ServerClick
         Try
-            RptAssistants.DataSource = Nothing
+            RptAssistants.DataSource = New DataTable
             RptAssistants.DataBind()
 
-            rptSurgeon.DataSource = Nothing
+            rptSurgeon.DataSource = New DataTable
             rptSurgeon.DataBind()
 
-            RptAnaesthasia.DataSource = Nothing
+            RptAnaesthasia.DataSource = New DataTable
             RptAnaesthasia.DataBind()
 
-            RptImplants.DataSource = Nothing
+            RptImplants.DataSource = New DataTable
             RptImplants.DataBind()
 
-            rptProcedure.DataSource = Nothing
+            rptProcedure.DataSource = New DataTable
             rptProcedure.DataBind()
+
+            rptIVAccess.DataSource = New DataTable
+            rptIVAccess.DataBind()
+
+            rptRegional.DataSource = New DataTable
+            rptRegional.DataBind()
 
             If hidCode.Value <> "" Then
                 RunScript("$('#imgMenuSelector').show();", True)
@@ -1067,7 +1073,7 @@ Partial Class EMR_AnaesthesiaRecord
                     rptSurgeon.DataSource = dtEMR
                     rptSurgeon.DataBind()
                 Else
-                    rptSurgeon.DataSource = Nothing
+                    rptSurgeon.DataSource = dtEMR
                     rptSurgeon.DataBind()
                 End If
                 'Assistants
@@ -1076,7 +1082,7 @@ Partial Class EMR_AnaesthesiaRecord
                     RptAssistants.DataSource = dtEMR
                     RptAssistants.DataBind()
                 Else
-                    RptAssistants.DataSource = Nothing
+                    RptAssistants.DataSource = dtEMR
                     RptAssistants.DataBind()
                 End If
                 'Anaesthesia
@@ -1085,7 +1091,7 @@ Partial Class EMR_AnaesthesiaRecord
                     RptAnaesthasia.DataSource = dtEMR
                     RptAnaesthasia.DataBind()
                 Else
-                    RptAnaesthasia.DataSource = Nothing
+                    RptAnaesthasia.DataSource = dtEMR
                     RptAnaesthasia.DataBind()
                 End If
                 'Air way
@@ -1094,7 +1100,7 @@ Partial Class EMR_AnaesthesiaRecord
                     RptImplants.DataSource = dtEMR
                     RptImplants.DataBind()
                 Else
-                    RptImplants.DataSource = Nothing
+                    RptImplants.DataSource = dtEMR
                     RptImplants.DataBind()
                 End If
                 'Procedure
@@ -1103,7 +1109,7 @@ Partial Class EMR_AnaesthesiaRecord
                     rptProcedure.DataSource = dtEMR
                     rptProcedure.DataBind()
                 Else
-                    rptProcedure.DataSource = Nothing
+                    rptProcedure.DataSource = dtEMR
                     rptProcedure.DataBind()
                 End If
                 'IV Access 
@@ -1112,7 +1118,7 @@ Partial Class EMR_AnaesthesiaRecord
                     rptIVAccess.DataSource = dtEMR
                     rptIVAccess.DataBind()
                 Else
-                    rptIVAccess.DataSource = Nothing
+                    rptIVAccess.DataSource = dtEMR
                     rptIVAccess.DataBind()
                 End If
                 'Regional 
@@ -1121,7 +1127,7 @@ Partial Class EMR_AnaesthesiaRecord
                     rptRegional.DataSource = dtEMR
                     rptRegional.DataBind()
                 Else
-                    rptRegional.DataSource = Nothing
+                    rptRegional.DataSource = dtEMR
                     rptRegional.DataBind()
                 End If
             Else
@@ -1185,7 +1191,7 @@ Partial Class EMR_AnaesthesiaRecord
                 If hidCode.Value <> "" AndAlso hidCode.Value = IIf(IsDBNull(dtEMR.Rows(i)("AN_CODE")), "", dtEMR.Rows(i)("AN_CODE")) Then
                     html += " <li class='IPMenuActive' " & SelAttr & ">"
                     currStatus = "1"
-                ElseIf currStatus = "" AndAlso i = 0 Then
+                ElseIf Val(hidCode.Value) = 0 AndAlso i = 0 Then
                     html += " <li class='IPMenuActive' " & SelAttr & ">"
                 Else
                     html += " <li id=" & i & "  " & SelAttr & ">"
@@ -1217,7 +1223,7 @@ Partial Class EMR_AnaesthesiaRecord
         Dim ObjOPBLL As New Cylaza.Mediware.CAS.Domain.OperationNotesBLL
         Try
             Dim dRes As Boolean = ObjOPBLL.DeleteAnesthesiaRecord(CLng(paramData("AnCode")))
-            Return CStr(True)
+            Return CStr(dRes)
         Catch ex As Exception
             ObjGenFun.AddToLogFile("Method : " + System.Reflection.MethodBase.GetCurrentMethod().Name + " , " + "Exception: " + ex.Message + " Exception Path : " + Web.HttpContext.Current.Request.RawUrl, ex, "", "")
             Return ""
@@ -1294,7 +1300,7 @@ Partial Class EMR_AnaesthesiaRecord
                     If paramData("Slno") <> "" AndAlso paramData("Slno") = IIf(IsDBNull(dtEMR.Rows(i)("SLNO")), "", dtEMR.Rows(i)("SLNO")) Then
                         html += " <li class='IPMenuActive' " & SelAttr & ">"
                         currStatus = "1"
-                    ElseIf currStatus = "" AndAlso i = 0 Then
+                    ElseIf Val(paramData("Slno")) = 0 AndAlso i = 0 Then
                         html += " <li class='IPMenuActive' " & SelAttr & ">"
                     Else
                         html += " <li id=" & i & "  " & SelAttr & ">"
@@ -1308,12 +1314,12 @@ Partial Class EMR_AnaesthesiaRecord
                 Next
                 html += "</ul>"
             Else
-                html = "<div style='padding:10px;'>No Data Found.<div>"
+                html = "<div style='padding:10px;'>No Data Found.</div>"
             End If
             Return html
         Catch ex As Exception
             ObjGenFun.AddToLogFile("Method : " + System.Reflection.MethodBase.GetCurrentMethod().Name + " , " + "Exception: " + ex.Message + " Exception Path : " + Web.HttpContext.Current.Request.RawUrl, ex, "", "")
-            Return "<div style='padding:10px;'>No Data Found.<div>"
+            Return "<div style='padding:10px;'>No Data Found.</div>"
         End Try
     End Function
 

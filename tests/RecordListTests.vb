@@ -1,4 +1,5 @@
-' Jobs 2 to 8: each list of the record takes a picked row, refuses the same pick twice and an empty pick, and removes a row, the others staying.
+' Jobs 2 to 8: each list of the record takes a picked row, refuses the same pick twice and an empty pick, and removes a row, the others staying;
+' the last row removed stays gone.
 <Collection("Site")>
 Public Class RecordListTests
     Private ReadOnly site As SiteFixture
@@ -33,5 +34,9 @@ Public Class RecordListTests
         page.PostBack(button, input, other, hidden, otherCode)
         page.PostBack(repeater & "$ctl01$imgDelete")
         Assert.Equal({other}, page.Rows(label))
+
+        page.PostBack(repeater & "$ctl01$imgDelete")
+        page.PostBack(button, input, "", hidden, "")
+        Assert.Empty(page.Rows(label))
     End Sub
 End Class

@@ -46,6 +46,11 @@ Public Class RecordTests
         page.PostBack("BtnSave", "txtDate", "")
         Assert.Contains("Warning: Enter date of Anaesthesia.", page.Messages())
 
+        page.PostBack("BtnCancel")
+        page.PostBack("BtnNameofProcd", "txtNameofProcedure", "Hernia Repair", "hidProcedureCOde", "PR03")
+        page.PostBack("BtnSave", "txtDate", "01/03/2026 08:00:00 AM")
+        Assert.Contains("Warning: Select Surgeons.", page.Messages())
+
         page.Open()
         Assert.Equal("", page.Field("hidCode"))
     End Sub
@@ -90,6 +95,22 @@ Public Class RecordTests
         page.PostBack("BtnCancel", "hidCode", first)
         Assert.Equal(first, page.Field("hidCode"))
         Assert.Equal("first", page.Field("txtNPOStatus"))
+    End Sub
+
+    <Fact>
+    Public Sub AReopenedRecordKeepsNoneOfTheRowsShownBefore()
+        Dim page As New RecordPage(site, "P-REOPEN")
+        Dim plain As String = page.SaveRecord("01/03/2026 08:00:00 AM", "plain")
+        page.SaveFullRecord()
+        page.PostBack("BtnCancel", "hidCode", plain)
+        page.PostBack("BtnNameofProcd", "txtNameofProcedure", "Hernia Repair", "hidProcedureCOde", "PR03")
+        page.PostBack("BtnSave")
+
+        page.PostBack("BtnCancel", "hidCode", plain)
+        Assert.Equal({"Hernia Repair"}, page.Rows("lblProcedure"))
+        For Each label As String In {"lblAssistants", "lblAnaesthasia", "lblImplants", "lblTechnique", "lblIVAccess"}
+            Assert.Empty(page.Rows(label))
+        Next
     End Sub
 
     <Fact>
