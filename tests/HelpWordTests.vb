@@ -1,4 +1,4 @@
-' The pickers' help words (AjaxRequest.aspx) that every Add of jobs 2 to 8 starts from.
+' The pickers' help words (AjaxRequest.aspx) that every Add of a record's list starts from.
 <Collection("Site")>
 Public Class HelpWordTests
     Private ReadOnly site As SiteFixture

@@ -1,4 +1,4 @@
-' Job 15: the record's monitoring entries through the page methods.
+' The record's monitoring entries through the page methods.
 <Collection("Site")>
 Public Class MonitoringTests
     Private ReadOnly site As SiteFixture

@@ -1,4 +1,4 @@
-' Job 14: the preview of a record.
+' The preview of a record.
 <Collection("Site")>
 Public Class PreviewTests
     Private ReadOnly site As SiteFixture

@@ -1,4 +1,4 @@
-' Jobs 2 to 8: each list of the record takes a picked row, refuses the same pick twice and an empty pick, and removes a row, the others staying;
+' Each list of the record takes a picked row, refuses the same pick twice and an empty pick, and removes a row, the others staying;
 ' the last row removed stays gone.
 <Collection("Site")>
 Public Class RecordListTests

@@ -1,4 +1,4 @@
-' Jobs 9 to 13 and the record's list of earlier records, through the page against the database.
+' New, Save, Cancel and reopen, Edit and Delete, and the record's list of earlier records, through the page against the database.
 <Collection("Site")>
 Public Class RecordTests
     Private ReadOnly site As SiteFixture
