@@ -1,5 +1,3 @@
-Imports System.Web.UI.HtmlControls
-
 ' The read-only preview of one anaesthesia record (query string AnCode), opened from the record page's Preview.
 Public Class EMR_AnaesthesiaRecordPreview
     Inherits System.Web.UI.Page

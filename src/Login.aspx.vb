@@ -1,5 +1,3 @@
-Imports System.Web.UI.HtmlControls
-
 ' Sign-in stand-in: puts the user code into the session and returns to the page the user came from.
 Public Class Login
     Inherits System.Web.UI.Page

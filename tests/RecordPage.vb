@@ -1,5 +1,3 @@
-Imports System.Text.RegularExpressions
-
 ' A signed-in user on the Anaesthesia Record of one patient, as a browser drives it: GET, postbacks that carry the
 ' page's fields (hidden ones too), and the page methods as JSON.
 Public Class RecordPage
