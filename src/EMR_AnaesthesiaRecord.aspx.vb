@@ -162,13 +162,8 @@ Partial Class EMR_AnaesthesiaRecord
                     End If
                 Next
 
-                If dt.Rows.Count() > 0 Then
-                    RptAnaesthasia.DataSource = dt
-                    RptAnaesthasia.DataBind()
-                Else
-                    RptAnaesthasia.DataSource = dt
-                    RptAnaesthasia.DataBind()
-                End If
+                RptAnaesthasia.DataSource = dt
+                RptAnaesthasia.DataBind()
             End If
         Catch ex As Exception
             Dim ObjGenFun As New GenFunction
@@ -199,13 +194,8 @@ Partial Class EMR_AnaesthesiaRecord
                 End If
             Next
 
-            If dt.Rows.Count() > 0 Then
-                rptSurgeon.DataSource = dt
-                rptSurgeon.DataBind()
-            Else
-                rptSurgeon.DataSource = dt
-                rptSurgeon.DataBind()
-            End If
+            rptSurgeon.DataSource = dt
+            rptSurgeon.DataBind()
         End If
     End Sub
 
@@ -228,13 +218,8 @@ Partial Class EMR_AnaesthesiaRecord
                 End If
             Next
 
-            If dt.Rows.Count() > 0 Then
-                RptAssistants.DataSource = dt
-                RptAssistants.DataBind()
-            Else
-                RptAssistants.DataSource = dt
-                RptAssistants.DataBind()
-            End If
+            RptAssistants.DataSource = dt
+            RptAssistants.DataBind()
         End If
     End Sub
 
@@ -258,13 +243,8 @@ Partial Class EMR_AnaesthesiaRecord
                     End If
                 Next
 
-                If dt.Rows.Count() > 0 Then
-                    rptProcedure.DataSource = dt
-                    rptProcedure.DataBind()
-                Else
-                    rptProcedure.DataSource = dt
-                    rptProcedure.DataBind()
-                End If
+                rptProcedure.DataSource = dt
+                rptProcedure.DataBind()
             End If
         Catch ex As Exception
             Dim ObjGenFun As New GenFunction
@@ -531,13 +511,8 @@ Partial Class EMR_AnaesthesiaRecord
                     End If
                 Next
 
-                If dt.Rows.Count() > 0 Then
-                    RptImplants.DataSource = dt
-                    RptImplants.DataBind()
-                Else
-                    RptImplants.DataSource = dt
-                    RptImplants.DataBind()
-                End If
+                RptImplants.DataSource = dt
+                RptImplants.DataBind()
             End If
         Catch ex As Exception
             Dim ObjGenFun As New GenFunction
@@ -625,13 +600,8 @@ Partial Class EMR_AnaesthesiaRecord
                     End If
                 Next
 
-                If dt.Rows.Count() > 0 Then
-                    rptIVAccess.DataSource = dt
-                    rptIVAccess.DataBind()
-                Else
-                    rptIVAccess.DataSource = dt
-                    rptIVAccess.DataBind()
-                End If
+                rptIVAccess.DataSource = dt
+                rptIVAccess.DataBind()
             End If
         Catch ex As Exception
             Dim ObjGenFun As New GenFunction
@@ -741,13 +711,8 @@ Partial Class EMR_AnaesthesiaRecord
                     End If
                 Next
 
-                If dt.Rows.Count() > 0 Then
-                    rptRegional.DataSource = dt
-                    rptRegional.DataBind()
-                Else
-                    rptRegional.DataSource = dt
-                    rptRegional.DataBind()
-                End If
+                rptRegional.DataSource = dt
+                rptRegional.DataBind()
             End If
         Catch ex As Exception
             Dim ObjGenFun As New GenFunction
@@ -1069,67 +1034,32 @@ Partial Class EMR_AnaesthesiaRecord
                 txtoldMedication.Value = dtEMR.Rows(0)("AN_MEDICINE") & ""
                 'Surgeon
                 dtEMR = ObjOPNotesBLL.GetAnaesthesiaRecordDetails("SU", CLng(Val(hidCode.Value)))
-                If dtEMR.Rows.Count > 0 Then
-                    rptSurgeon.DataSource = dtEMR
-                    rptSurgeon.DataBind()
-                Else
-                    rptSurgeon.DataSource = dtEMR
-                    rptSurgeon.DataBind()
-                End If
+                rptSurgeon.DataSource = dtEMR
+                rptSurgeon.DataBind()
                 'Assistants
                 dtEMR = ObjOPNotesBLL.GetAnaesthesiaRecordDetails("AS", CLng(Val(hidCode.Value)))
-                If dtEMR.Rows.Count > 0 Then
-                    RptAssistants.DataSource = dtEMR
-                    RptAssistants.DataBind()
-                Else
-                    RptAssistants.DataSource = dtEMR
-                    RptAssistants.DataBind()
-                End If
+                RptAssistants.DataSource = dtEMR
+                RptAssistants.DataBind()
                 'Anaesthesia
                 dtEMR = ObjOPNotesBLL.GetAnaesthesiaRecordDetails("AN", CLng(Val(hidCode.Value)))
-                If dtEMR.Rows.Count > 0 Then
-                    RptAnaesthasia.DataSource = dtEMR
-                    RptAnaesthasia.DataBind()
-                Else
-                    RptAnaesthasia.DataSource = dtEMR
-                    RptAnaesthasia.DataBind()
-                End If
+                RptAnaesthasia.DataSource = dtEMR
+                RptAnaesthasia.DataBind()
                 'Air way
                 dtEMR = ObjOPNotesBLL.GetAnaesthesiaRecordDetails("IM", CLng(Val(hidCode.Value)))
-                If dtEMR.Rows.Count > 0 Then
-                    RptImplants.DataSource = dtEMR
-                    RptImplants.DataBind()
-                Else
-                    RptImplants.DataSource = dtEMR
-                    RptImplants.DataBind()
-                End If
+                RptImplants.DataSource = dtEMR
+                RptImplants.DataBind()
                 'Procedure
                 dtEMR = ObjOPNotesBLL.GetAnaesthesiaRecordDetails("PR", CLng(Val(hidCode.Value)))
-                If dtEMR.Rows.Count > 0 Then
-                    rptProcedure.DataSource = dtEMR
-                    rptProcedure.DataBind()
-                Else
-                    rptProcedure.DataSource = dtEMR
-                    rptProcedure.DataBind()
-                End If
+                rptProcedure.DataSource = dtEMR
+                rptProcedure.DataBind()
                 'IV Access 
                 dtEMR = ObjOPNotesBLL.GetAnaesthesiaRecordDetails("IV", CLng(Val(hidCode.Value)))
-                If dtEMR.Rows.Count > 0 Then
-                    rptIVAccess.DataSource = dtEMR
-                    rptIVAccess.DataBind()
-                Else
-                    rptIVAccess.DataSource = dtEMR
-                    rptIVAccess.DataBind()
-                End If
+                rptIVAccess.DataSource = dtEMR
+                rptIVAccess.DataBind()
                 'Regional 
                 dtEMR = ObjOPNotesBLL.GetAnaesthesiaRecordDetails("RE", CLng(Val(hidCode.Value)))
-                If dtEMR.Rows.Count > 0 Then
-                    rptRegional.DataSource = dtEMR
-                    rptRegional.DataBind()
-                Else
-                    rptRegional.DataSource = dtEMR
-                    rptRegional.DataBind()
-                End If
+                rptRegional.DataSource = dtEMR
+                rptRegional.DataBind()
             Else
                 hidCode.Value = ""
             End If
