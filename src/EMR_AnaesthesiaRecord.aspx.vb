@@ -58,10 +58,8 @@ Partial Class EMR_AnaesthesiaRecord
                 txtPosition.Items.Insert(0, New ListItem("Select", "0"))
 
                 If Request("DoCode") <> Nothing Then
-                    Dim strdocDvept As String = ""
                     Dim objDocDept As New Cylaza.Mediware.CAS.Domain.DoctorBLL
-                    strdocDvept = objDocDept.GetDoctorDepartment(Request("DoCode").ToString, True)
-                    hidDeptCode.Value = strdocDvept
+                    hidDeptCode.Value = objDocDept.GetDoctorDepartment(Request("DoCode"), True)
                 End If
 
                 LoadPreviousData()
@@ -1004,12 +1002,12 @@ Partial Class EMR_AnaesthesiaRecord
                     txtTimeTo.Value = ObjGenFun.GetDateString(dtEMR.Rows(0)("AN_TIMETO"), "hh:mm:ss tt")
                 End If
 
-                optIncision.Checked = IIf(((dtEMR.Rows(0)("INCISION") & "") = "Y"), True, False)
-                chkECG.Checked = IIf(((dtEMR.Rows(0)("ECG") & "") = "Y"), True, False)
-                chkNIBP.Checked = IIf(((dtEMR.Rows(0)("NIBP") & "") = "Y"), True, False)
-                chkARTBP.Checked = IIf(((dtEMR.Rows(0)("ARTBP") & "") = "Y"), True, False)
-                chkPULSE.Checked = IIf(((dtEMR.Rows(0)("PULSE") & "") = "Y"), True, False)
-                chkPNS.Checked = IIf(((dtEMR.Rows(0)("PNS") & "") = "Y"), True, False)
+                optIncision.Checked = (dtEMR.Rows(0)("INCISION") & "") = "Y"
+                chkECG.Checked = (dtEMR.Rows(0)("ECG") & "") = "Y"
+                chkNIBP.Checked = (dtEMR.Rows(0)("NIBP") & "") = "Y"
+                chkARTBP.Checked = (dtEMR.Rows(0)("ARTBP") & "") = "Y"
+                chkPULSE.Checked = (dtEMR.Rows(0)("PULSE") & "") = "Y"
+                chkPNS.Checked = (dtEMR.Rows(0)("PNS") & "") = "Y"
                 txtVentilator.Value = dtEMR.Rows(0)("VENTILATOR") & ""
                 txtTidalVolume.Value = dtEMR.Rows(0)("TIDALVOLUME") & ""
                 txtFrequency.Value = dtEMR.Rows(0)("FREQUENCY") & ""
@@ -1088,8 +1086,6 @@ Partial Class EMR_AnaesthesiaRecord
         Dim html As String = ""
         Dim Date2 As String = ""
         Dim SelAttr As String = ""
-        Dim Date1 As String = ""
-        Dim currStatus As String = ""
         Dim i As Integer
         Try
             hdnChanged.Value = "0"
@@ -1120,7 +1116,6 @@ Partial Class EMR_AnaesthesiaRecord
                 SelAttr = SelAttr & " data-OTCode=" & IIf(IsDBNull(dtEMR.Rows(i)("AN_CODE")), "", dtEMR.Rows(i)("AN_CODE"))
                 If hidCode.Value <> "" AndAlso hidCode.Value = IIf(IsDBNull(dtEMR.Rows(i)("AN_CODE")), "", dtEMR.Rows(i)("AN_CODE")) Then
                     html += " <li class='IPMenuActive' " & SelAttr & ">"
-                    currStatus = "1"
                 ElseIf Val(hidCode.Value) = 0 AndAlso i = 0 Then
                     html += " <li class='IPMenuActive' " & SelAttr & ">"
                 Else
@@ -1148,7 +1143,6 @@ Partial Class EMR_AnaesthesiaRecord
 
     <Web.Services.WebMethod()>
     Public Shared Function DeleteAnesthesiaRecord(paramData As Dictionary(Of String, String)) As String
-        Dim Dt As New DataTable
         Dim ObjGenFun As New GenFunction
         Dim ObjOPBLL As New Cylaza.Mediware.CAS.Domain.OperationNotesBLL
         Try
@@ -1214,7 +1208,6 @@ Partial Class EMR_AnaesthesiaRecord
         Dim Date2 As String = ""
         Dim Date3 As String = ""
         Dim SelAttr As String = ""
-        Dim currStatus As String = ""
         Dim i As Integer
         Try
             dtEMR = ObjOPNotesBLL.GetAnasthesiaMonitoring(paramData("AnCode"), 0)
@@ -1229,7 +1222,6 @@ Partial Class EMR_AnaesthesiaRecord
                     SelAttr = SelAttr & " data-MonitorSlno=" & IIf(IsDBNull(dtEMR.Rows(i)("SLNO")), "", dtEMR.Rows(i)("SLNO"))
                     If paramData("Slno") <> "" AndAlso paramData("Slno") = IIf(IsDBNull(dtEMR.Rows(i)("SLNO")), "", dtEMR.Rows(i)("SLNO")) Then
                         html += " <li class='IPMenuActive' " & SelAttr & ">"
-                        currStatus = "1"
                     ElseIf Val(paramData("Slno")) = 0 AndAlso i = 0 Then
                         html += " <li class='IPMenuActive' " & SelAttr & ">"
                     Else
@@ -1260,7 +1252,6 @@ Partial Class EMR_AnaesthesiaRecord
         Dim dtEMR As New DataTable
         Dim lEMR As New Collections.Generic.Dictionary(Of String, String)
         Try
-            Dim objEMRDto As New Cylaza.Mediware.CAS.Core.AnasthesiaMonitoringDto
             dtEMR = ObjOPNotesBLL.GetAnasthesiaMonitoring(CStr(Val(paramData("AN_CODE"))), CLng(Val(paramData("Slno"))))
             If dtEMR.Rows.Count > 0 Then
 
