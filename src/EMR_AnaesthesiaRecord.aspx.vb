@@ -181,14 +181,14 @@ Partial Class EMR_AnaesthesiaRecord
             dt.Columns.Add("DO_CODE")
 
             Dim lblSurgeon As New Label
-            Dim HidSurgeonCode As New HtmlInputHidden
+            Dim rowSurgeonCode As New HtmlInputHidden
 
             For I As Integer = 0 To rptSurgeon.Items.Count - 1
                 lblSurgeon = DirectCast(rptSurgeon.Items(I).FindControl("lblSurgeon"), Label)
-                HidSurgeonCode = DirectCast(rptSurgeon.Items(I).FindControl("rptSurgeonCode"), HtmlInputHidden)
+                rowSurgeonCode = DirectCast(rptSurgeon.Items(I).FindControl("rptSurgeonCode"), HtmlInputHidden)
 
-                If HidSurgeonCode.Value <> e.CommandArgument.ToString() Then
-                    dt.Rows.Add(lblSurgeon.Text, HidSurgeonCode.Value)
+                If rowSurgeonCode.Value <> e.CommandArgument.ToString() Then
+                    dt.Rows.Add(lblSurgeon.Text, rowSurgeonCode.Value)
                 End If
             Next
 
@@ -258,17 +258,17 @@ Partial Class EMR_AnaesthesiaRecord
             dt.Columns.Add("DO_CODE")
 
             Dim lblSurgeon As New Label
-            Dim HidSurgeonCode As New HtmlInputHidden
+            Dim rowSurgeonCode As New HtmlInputHidden
 
             For I As Integer = 0 To rptSurgeon.Items.Count - 1
                 lblSurgeon = DirectCast(rptSurgeon.Items(I).FindControl("lblSurgeon"), Label)
-                HidSurgeonCode = DirectCast(rptSurgeon.Items(I).FindControl("rptSurgeonCode"), HtmlInputHidden)
+                rowSurgeonCode = DirectCast(rptSurgeon.Items(I).FindControl("rptSurgeonCode"), HtmlInputHidden)
 
-                If HidSurgeonCode.Value = hidSurgenCode.Value And TxtSurgeon.Value.Trim <> "" Then
+                If rowSurgeonCode.Value = hidSurgenCode.Value And TxtSurgeon.Value.Trim <> "" Then
                     RunScript("ShowError('Warning','Surgeon Already Selected');")
                     Return False
                 Else
-                    dt.Rows.Add(lblSurgeon.Text, HidSurgeonCode.Value)
+                    dt.Rows.Add(lblSurgeon.Text, rowSurgeonCode.Value)
                 End If
             Next
 
@@ -875,36 +875,36 @@ Partial Class EMR_AnaesthesiaRecord
 
             With rptSurgeon
                 For i As Integer = 0 To rptSurgeon.Items.Count - 1
-                    Dim objsurgen As New Cylaza.Mediware.CAS.Core.OPNotesSurgeonDto
-                    objsurgen.slno = i
-                    objsurgen.asst_code = CType(.Items(i).FindControl("rptSurgeonCode"), HtmlInputHidden).Value
-                    objsurgen.asst_name = CType(.Items(i).FindControl("lblSurgeon"), Label).Text
-                    objsurgen.SURGASST = 2
-                    objsurgen.us_code = objAnaeRec.US_CODE
-                    lSurgeonList.Add(objsurgen)
+                    Dim objSurgeon As New Cylaza.Mediware.CAS.Core.OPNotesSurgeonDto
+                    objSurgeon.slno = i
+                    objSurgeon.asst_code = CType(.Items(i).FindControl("rptSurgeonCode"), HtmlInputHidden).Value
+                    objSurgeon.asst_name = CType(.Items(i).FindControl("lblSurgeon"), Label).Text
+                    objSurgeon.SURGASST = 2
+                    objSurgeon.us_code = objAnaeRec.US_CODE
+                    lSurgeonList.Add(objSurgeon)
                 Next
             End With
 
             With RptAssistants
                 For i As Integer = 0 To RptAssistants.Items.Count - 1
-                    Dim objAssinst As New Cylaza.Mediware.CAS.Core.OPNotesAssistDto
-                    objAssinst.slno = i
-                    objAssinst.asst_code = CType(.Items(i).FindControl("rptAssistantsCode"), HtmlInputHidden).Value
-                    objAssinst.asst_name = CType(.Items(i).FindControl("lblAssistants"), Label).Text
-                    objAssinst.SURGASST = 3
-                    objAssinst.us_code = objAnaeRec.US_CODE
-                    lAssistantsList.Add(objAssinst)
+                    Dim objAssistant As New Cylaza.Mediware.CAS.Core.OPNotesAssistDto
+                    objAssistant.slno = i
+                    objAssistant.asst_code = CType(.Items(i).FindControl("rptAssistantsCode"), HtmlInputHidden).Value
+                    objAssistant.asst_name = CType(.Items(i).FindControl("lblAssistants"), Label).Text
+                    objAssistant.SURGASST = 3
+                    objAssistant.us_code = objAnaeRec.US_CODE
+                    lAssistantsList.Add(objAssistant)
                 Next
             End With
 
             With RptAnaesthasia
                 For i As Integer = 0 To RptAnaesthasia.Items.Count - 1
-                    Dim objRptAnaesthasia As New Cylaza.Mediware.CAS.Core.OPNotesAnasthDto
-                    objRptAnaesthasia.slno = i
-                    objRptAnaesthasia.aneasth_code = CType(.Items(i).FindControl("rptAnaesthasiaCode"), HtmlInputHidden).Value
-                    objRptAnaesthasia.aneasth_name = CType(.Items(i).FindControl("lblAnaesthasia"), Label).Text
-                    objRptAnaesthasia.us_code = objAnaeRec.US_CODE
-                    lAnaesthasiaList.Add(objRptAnaesthasia)
+                    Dim objAnaesthasia As New Cylaza.Mediware.CAS.Core.OPNotesAnasthDto
+                    objAnaesthasia.slno = i
+                    objAnaesthasia.aneasth_code = CType(.Items(i).FindControl("rptAnaesthasiaCode"), HtmlInputHidden).Value
+                    objAnaesthasia.aneasth_name = CType(.Items(i).FindControl("lblAnaesthasia"), Label).Text
+                    objAnaesthasia.us_code = objAnaeRec.US_CODE
+                    lAnaesthasiaList.Add(objAnaesthasia)
                 Next
             End With
 
@@ -920,18 +920,18 @@ Partial Class EMR_AnaesthesiaRecord
 
             With rptIVAccess
                 For i As Integer = 0 To rptIVAccess.Items.Count - 1
-                    Dim objProcedure As New Cylaza.Mediware.CAS.Core.AnasthesiaIVAccsessDto
-                    objProcedure.IV_ACODE = CType(.Items(i).FindControl("hdnIVAccessCode"), HtmlInputHidden).Value
-                    ivAccessList.Add(objProcedure)
+                    Dim objIVAccess As New Cylaza.Mediware.CAS.Core.AnasthesiaIVAccsessDto
+                    objIVAccess.IV_ACODE = CType(.Items(i).FindControl("hdnIVAccessCode"), HtmlInputHidden).Value
+                    ivAccessList.Add(objIVAccess)
                 Next
             End With
 
             With rptRegional
                 For i As Integer = 0 To rptRegional.Items.Count - 1
-                    Dim objProcedure As New Cylaza.Mediware.CAS.Core.AnasthesiaRegionalDto
-                    objProcedure.RE_CODEMED = CType(.Items(i).FindControl("hdnMedicationCode"), HtmlInputHidden).Value
-                    objProcedure.RE_CODETECH = CType(.Items(i).FindControl("hdnTechniqueCode"), HtmlInputHidden).Value
-                    regionalList.Add(objProcedure)
+                    Dim objRegional As New Cylaza.Mediware.CAS.Core.AnasthesiaRegionalDto
+                    objRegional.RE_CODEMED = CType(.Items(i).FindControl("hdnMedicationCode"), HtmlInputHidden).Value
+                    objRegional.RE_CODETECH = CType(.Items(i).FindControl("hdnTechniqueCode"), HtmlInputHidden).Value
+                    regionalList.Add(objRegional)
                 Next
             End With
 
