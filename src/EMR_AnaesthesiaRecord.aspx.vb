@@ -79,7 +79,7 @@ Partial Class EMR_AnaesthesiaRecord
         If (addScriptTag) Then
             Script = "$(document).ready(function() {   " + Script + "});"
         End If
-        ScriptManager.RegisterClientScriptBlock(Me, Me.[GetType](), DateTime.Now.ToString("yyyyMMddHHmmss") & CStr(Rnd(1500)), Script, True)
+        ScriptManager.RegisterClientScriptBlock(Me, Me.GetType(), DateTime.Now.ToString("yyyyMMddHHmmss") & CStr(Rnd(1500)), Script, True)
     End Sub
 
 #Region "Anaesthasia"
